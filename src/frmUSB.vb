@@ -189,8 +189,8 @@ Public Class frmUSB
     End Sub
 
     Private Sub LinkLabel2_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
-        System.Diagnostics.Process.Start("http://forum.example")
-        System.Diagnostics.Process.Start("http://forum.example/phpbb3/viewtopic.php?f=39&t=288")
+        System.Diagnostics.Process.Start("xdg-open", "http://forum.example")
+        System.Diagnostics.Process.Start("xdg-open", "http://forum.example/phpbb3/viewtopic.php?f=39&t=288")
     End Sub
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
@@ -198,6 +198,6 @@ Public Class frmUSB
     End Sub
 
     Private Sub LinkLabel3_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel3.LinkClicked
-        System.Diagnostics.Process.Start("http://forum.example/phpbb3/viewtopic.php?f=39&t=288")
+        System.Diagnostics.Process.Start("xdg-open", "http://forum.example/phpbb3/viewtopic.php?f=39&t=288")
     End Sub
 End Class

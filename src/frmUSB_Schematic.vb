@@ -1,0 +1,3 @@
+Public Class frmUSB_Schematic
+
+End Class
