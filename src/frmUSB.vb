@@ -1,6 +1,6 @@
 Public Class frmUSB
-    Dim VendorID As Int16
-    Dim ProductID As Int16
+    Dim VendorID As Int32
+    Dim ProductID As Int32
     Dim BufferIn() As Byte
     Dim BufferOut() As Byte
     Dim BufferInSize As Byte
@@ -16,11 +16,11 @@ Public Class frmUSB
             ' ReDim takes the upper bound, so a size of 32 gives 33 elements (0 to 32). Element 0
             ' holds the report ID and the data bytes sit at 1 to 32.
             ReDim BufferIn(CByte(txtBufferInSize.Text))
-            ReDim BufferOut(CByte(txtBufferOutSize.Text))
 
             ' CByte limits sizes to 0 to 255. Bad or out-of-range text throws to the message box,
-            ' leaving any fields already assigned above updated.
+            ' leaving any fields already assigned above updated; each buffer changes with its size.
             BufferInSize = CByte(txtBufferInSize.Text)
+            ReDim BufferOut(CByte(txtBufferOutSize.Text))
             BufferOutSize = CByte(txtBufferOutSize.Text)
 
             lstReport.Items.Clear()

@@ -189,12 +189,12 @@ Public Class JobTests
     Public Sub UpdateReconnectsWithTheNewSettings()
         Start()
         PlugAndWait()
-        Dim reports As String = Path.Combine(Plug("1234-5678"), "in")
-        Form.txtVendorID.Text = "1234"
-        Form.txtProductID.Text = "5678"
+        Dim reports As String = Path.Combine(Plug("40000-50000"), "in")
+        Form.txtVendorID.Text = "40000"
+        Form.txtProductID.Text = "50000"
         Form.txtBufferInSize.Text = "2"
         Form.txtBufferOutSize.Text = "8"
-        Form.cmdUpdate.PerformClick()
+        AnsweringDialogs("", Sub() Form.cmdUpdate.PerformClick())
         Assert.Equal(8, Form.lstReport.Items.Count)
         Assert.True(WaitFor(Function() Log.StartsWith("Device plugged in @ ")))
         Pump()
