@@ -192,7 +192,7 @@ Public Class JobTests
         Dim reports As String = Path.Combine(Plug("40000-50000"), "in")
         Form.txtVendorID.Text = "40000"
         Form.txtProductID.Text = "50000"
-        Form.txtBufferInSize.Text = "2"
+        Form.txtBufferInSize.Text = "40"
         Form.txtBufferOutSize.Text = "8"
         AnsweringDialogs("", Sub() Form.cmdUpdate.PerformClick())
         Assert.Equal(8, Form.lstReport.Items.Count)
@@ -201,7 +201,8 @@ Public Class JobTests
         File.AppendAllText(reports, "7 8 9" & vbLf)
         Assert.True(WaitFor(Function() Form.txtRX.Text = "1"))
         Assert.Equal("1", Form.txtConnects.Text)
-        Assert.EndsWith("Buffer 0 = 7" & vbCrLf & "Buffer 1 = 8" & vbCrLf, Log)
+        Assert.Contains("Buffer 0 = 7" & vbCrLf & "Buffer 1 = 8" & vbCrLf, Log)
+        Assert.EndsWith("Buffer 39 = 0" & vbCrLf, Log)
     End Sub
 
     <Fact>
