@@ -39,7 +39,7 @@ Public Class frmUSB
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmUSB_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If System.Deployment.Application.ApplicationDeployment.IsNetworkDeployed Then
             Me.Text = "iHID by Jordan Vr " & My.Application.Deployment.CurrentVersion.ToString
         End If
@@ -53,7 +53,7 @@ Public Class frmUSB
         ConnectToHID(Me.Handle)
     End Sub
 
-    Private Sub Form1_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub frmUSB_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
         DisconnectFromHID()
     End Sub
 
@@ -105,7 +105,7 @@ Public Class frmUSB
         End If
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
+    Private Sub cmdUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUpdate.Click
         ' Disconnects, reloads the settings, then reconnects, which also resets the counters and
         ' the log.
         DisconnectFromHID()
@@ -134,7 +134,7 @@ Public Class frmUSB
         End Try
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSendReport.Click
+    Private Sub cmdSendReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSendReport.Click
         Dim cnter As Integer
         Dim handle As Int32
 
@@ -161,13 +161,13 @@ Public Class frmUSB
         End Try
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
+    Private Sub cmdExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         ' End stops the process without raising FormClosed, so the disconnect has to happen here.
         DisconnectFromHID()
         End
     End Sub
 
-    Private Sub cmdStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPause.Click
+    Private Sub cmdPause_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPause.Click
         cmdResume.Enabled = True
         cmdPause.Enabled = False
 
@@ -178,7 +178,7 @@ Public Class frmUSB
         End Try
     End Sub
 
-    Private Sub cmdStart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdResume.Click
+    Private Sub cmdResume_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdResume.Click
         cmdResume.Enabled = False
         cmdPause.Enabled = True
         Try
