@@ -84,22 +84,17 @@ Public Class frmUSB
     End Sub
 
     Public Sub OnChanged()
-        Dim handle As Int32
-
-        handle = hidGetHandle(VendorID, ProductID)
         hidSetReadNotify(hidGetHandle(VendorID, ProductID), True)
     End Sub
 
     Public Sub OnRead(ByVal pHandle As Int32)
         Dim cnter As Integer
-        Dim byteData As Byte
 
         If hidRead(pHandle, BufferIn(0)) = True Then
             txtInfo.AppendText("Report Recieved @ " & Date.Now & ControlChars.NewLine)
             ' Element 0 is skipped, so "Buffer 0" in the log is BufferIn(1).
             For cnter = 1 To BufferInSize
-                byteData = BufferIn(cnter)
-                txtInfo.AppendText("Buffer " & Trim(Str(cnter - 1)) & " = " & Trim(Str(byteData)) & ControlChars.NewLine)
+                txtInfo.AppendText("Buffer " & Trim(Str(cnter - 1)) & " = " & Trim(Str(BufferIn(cnter))) & ControlChars.NewLine)
             Next
             txtRX.Text = Trim(Str(CLng(txtRX.Text) + 1))
         End If
@@ -136,7 +131,6 @@ Public Class frmUSB
 
     Private Sub cmdSendReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSendReport.Click
         Dim cnter As Integer
-        Dim handle As Int32
 
         Application.DoEvents()
 
@@ -147,7 +141,6 @@ Public Class frmUSB
             BufferOut(cnter) = CByte(lstReport.Items(cnter - 1))
         Next
 
-        handle = hidGetHandle(VendorID, ProductID)
         Try
             hidWriteEx(VendorID, ProductID, BufferOut(0))
 
