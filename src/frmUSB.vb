@@ -109,20 +109,20 @@ Public Class frmUSB
     End Sub
 
     Private Sub lstReport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstReport.Click
-        Dim cnter As Integer
+        Dim index As Integer
         Dim result As String
 
-        cnter = lstReport.SelectedIndex
-        If (cnter = -1) Then
+        index = lstReport.SelectedIndex
+        If (index = -1) Then
             Exit Sub
         End If
 
         Try
-            result = InputBox("Enter byte data for BufferOut(" & Trim(Str(cnter)) & ")", "Edit Output Report Buffer", Trim(Str(lstReport.Items(cnter))))
+            result = InputBox("Enter byte data for BufferOut(" & Trim(Str(index)) & ")", "Edit Output Report Buffer", Trim(Str(lstReport.Items(index))))
             ' An empty entry or Cancel keeps the current value. Values outside 0 to 255 throw to
             ' the message box.
             If result <> "" Then
-                lstReport.Items(cnter) = CByte(result)
+                lstReport.Items(index) = CByte(result)
             End If
         Catch ex As Exception
             MsgBox(ex.Message)
